@@ -20,14 +20,13 @@ Public Class POSAfterEndDay
         End If
 
         Dim strSaleDate As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(saleDate)
-        Dim isEndDay As Boolean
+        Dim hasAdjustStockDocument As Boolean
         Dim objDisplayFrontReport As POSDisplayFrontReport
 
-        ' Despite its name, this flag records whether a completed type-57 document exists.
-        isEndDay = False
+        hasAdjustStockDocument = False
 
         If EndDaySQL.HasAdjustStockDocument(clsVariable.POSDBUtil, clsVariable.POSConn, strSaleDate, clsUtilData.POSShopID) = True Then
-            isEndDay = True
+            hasAdjustStockDocument = True
         End If
 
         ' Refuse before any stock change when the day is not closed.
@@ -37,7 +36,7 @@ Public Class POSAfterEndDay
         End If
 
         ' The reset runs only when no completed document exists.
-        If isEndDay = False Then
+        If hasAdjustStockDocument = False Then
             Dim POSModule As New POSInventoryPOROModule.POSInventoryPOROModule(clsVariable.POSDBUtil, clsVariable.POSConn, closeStaff.iStaffID, clsUtilData.POSShopID, POSLanguageFunction.POSLangID)
 
             ' On failure the method returns before the report prints.
